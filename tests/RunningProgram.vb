@@ -1,3 +1,6 @@
+' The program's window runs one at a time: Mono's Windows Forms keeps one message loop.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ' Starts the program as its Sub Main does (My.MyApplication.Run) on a thread of its own,
 ' and hands back its main window once the message loop is idle.
 Friend NotInheritable Class RunningProgram
@@ -36,8 +39,46 @@ Friend NotInheritable Class RunningProgram
     End Sub
 
     ' Runs an action on the window's own thread.
+    Public Sub OnForm(ByVal action As Action(Of WindowsApplication1.Form1))
+        Form.Invoke(action, Form)
+    End Sub
+
     Public Function OnForm(Of T)(ByVal action As Func(Of WindowsApplication1.Form1, T)) As T
         Return DirectCast(Form.Invoke(action, Form), T)
+    End Function
+
+    ' Waits, for at most 30 seconds, until the condition, read on the window's thread, holds.
+    Public Function WaitFor(ByVal condition As Func(Of WindowsApplication1.Form1, Boolean)) As Boolean
+        Dim deadline = DateTime.Now.AddSeconds(30)
+        Do Until OnForm(condition)
+            If DateTime.Now > deadline Then Return False
+            Thread.Sleep(100)
+        Loop
+        Return True
+    End Function
+
+    ' Picks a file with File > Open, as a person would: Mono's file dialog is a form of its own,
+    ' with an editable file-name box and an accept button.
+    Public Sub OpenFile(ByVal fileName As String)
+        Dim clicked = Form.BeginInvoke(New MethodInvoker(AddressOf Form.OpenToolStripMenuItem.PerformClick))
+        Assert.True(WaitFor(Function(f) Application.OpenForms.Count > 1), "the file dialog did not show")
+        OnForm(Sub(f)
+                   Dim dialog = Application.OpenForms.Cast(Of Form)().First(Function(d) d IsNot f)
+                   Dim nameBox = AllControls(dialog).OfType(Of ComboBox)().Single(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                   nameBox.Text = fileName
+                   dialog.AcceptButton.PerformClick()
+               End Sub)
+        Assert.True(clicked.AsyncWaitHandle.WaitOne(TimeSpan.FromSeconds(30)), "File > Open did not return")
+        Form.EndInvoke(clicked)
+    End Sub
+
+    Private Shared Iterator Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        For Each child As Control In parent.Controls
+            Yield child
+            For Each grandchild In AllControls(child)
+                Yield grandchild
+            Next
+        Next
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
