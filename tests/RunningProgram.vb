@@ -1,7 +1,7 @@
 ' The program's window runs one at a time: Mono's Windows Forms keeps one message loop.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' Starts the program as its Sub Main does (My.MyApplication.Run) on a thread of its own,
+' Starts the program through its Sub Main, on a thread of its own,
 ' and hands back its main window once the message loop is idle.
 Friend NotInheritable Class RunningProgram
     Implements IDisposable
@@ -15,7 +15,6 @@ Friend NotInheritable Class RunningProgram
         Dim shownForm As WindowsApplication1.Form1 = Nothing
         loopThread = New Thread(
             Sub()
-                Dim app As New WindowsApplication1.My.MyApplication()
                 Dim onIdle As EventHandler =
                     Sub()
                         shownForm = DirectCast(Application.OpenForms(0), WindowsApplication1.Form1)
@@ -23,9 +22,9 @@ Friend NotInheritable Class RunningProgram
                     End Sub
                 AddHandler Application.Idle, onIdle
                 Try
-                    app.Run(New String() {})
-                Catch ex As Exception
-                    failure = ex
+                    GetType(WindowsApplication1.Form1).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}})
+                Catch ex As Reflection.TargetInvocationException
+                    failure = ex.InnerException
                 Finally
                     RemoveHandler Application.Idle, onIdle
                     ready.Set()
