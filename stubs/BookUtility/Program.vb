@@ -4,10 +4,6 @@
 ' and prints what it read and wrote and in which mode.
 Module Program
     Function Main(ByVal args() As String) As Integer
-        If args.Length <> 3 Then
-            Console.Error.WriteLine("usage: bucherrad-utility <input file> <output folder> safe|unsafe")
-            Return 2
-        End If
         Dim lines() As String
         Try
             lines = File.ReadAllLines(args(0))
