@@ -8,11 +8,11 @@ Friend NotInheritable Class RunningProgram
 
     Public ReadOnly Form As WindowsApplication1.Form1
     Private ReadOnly loopThread As Thread
-    Private failure As Exception
 
     Public Sub New()
         Dim ready As New ManualResetEventSlim()
         Dim shownForm As WindowsApplication1.Form1 = Nothing
+        Dim failure As Exception = Nothing
         loopThread = New Thread(
             Sub()
                 Dim onIdle As EventHandler =
