@@ -17,8 +17,8 @@ Public Class Form1
 
     Private Sub AppendOutputText(ByVal text As String)
         If CompileOutput.InvokeRequired Then
-            ' Output events arrive on a worker thread, so the append is re-run on the UI thread,
-            ' and Invoke waits for it.
+            ' Without a synchronizing object, output events arrive on a worker thread, so the append
+            ' is re-run on the UI thread, and Invoke waits for it.
             Invoke(New AppendOutputTextDelegate(AddressOf AppendOutputText), text)
         Else
             CompileOutput.AppendText(text)
@@ -68,6 +68,8 @@ Public Class Form1
         End With
         ' Without this, Exited never fires and the wait cursor stays.
         RubyScript.EnableRaisingEvents = True
+        ' Exited is then queued to the window's thread, so it runs after the wait cursor is set below.
+        RubyScript.SynchronizingObject = Me
         CompileOutput.Text = "Generating book..." & vbNewLine
         RubyScript.Start()
         CompileOutput.Cursor = Cursors.WaitCursor

@@ -40,6 +40,20 @@ Public Class CompileTests
     End Sub
 
     <Fact>
+    Public Sub CompilePutsTheCursorBackOnTheWindowsThreadWhenTheUtilityExits()
+        Using program As New RunningProgram()
+            program.OpenFile(input)
+            Dim putBackFromAnotherThread As Boolean? = Nothing
+            program.OnForm(Sub(f) AddHandler f.CompileOutput.CursorChanged,
+                               Sub() If f.CompileOutput.Cursor = Cursors.Default Then putBackFromAnotherThread = f.InvokeRequired)
+            program.OnForm(Sub(f) f.CompileToolStripMenuItem1.PerformClick())
+            Assert.True(program.WaitFor(Function(f) putBackFromAnotherThread.HasValue AndAlso f.CompileOutput.Cursor = Cursors.Default),
+                        "the wait cursor stayed")
+            Assert.False(putBackFromAnotherThread.Value, "the cursor was put back from another thread")
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EnableScriptingHandsTheUtilityUnsafeMode()
         Using program As New RunningProgram()
             program.OpenFile(input)
