@@ -44,6 +44,8 @@ Public Class Form1
         Dim info As FileInfo
         info = My.Computer.FileSystem.GetFileInfo(inputFileName)
         Dim outputPath As String = info.DirectoryName
+        ' A trailing backslash, as in a drive root (C:\), is doubled so it does not escape the closing quote.
+        If outputPath.EndsWith("\") Then outputPath &= "\"
         cmdPath = Application.StartupPath & "\bucherrad-utility.exe"
         Dim safeOption As String
         If EnableScripting.Checked Then
