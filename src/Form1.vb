@@ -56,6 +56,8 @@ Public Class Form1
         ' Only failures from here on, such as a missing utility, reach the message box.
         On Error GoTo ErrHandler
 
+        ' The earlier run's process, its handles and streams, is released before it is replaced.
+        If RubyScript IsNot Nothing Then RubyScript.Dispose()
         RubyScript = New Process
         With RubyScript.StartInfo
             .FileName = cmdPath
