@@ -6,12 +6,12 @@ Public Class Form1
     Private applicationPath, cmdPath As String
     Private WithEvents RubyScript As Process
 
-    Private Sub MyProcess_ErrorDataReceived(ByVal sender As System.Object, ByVal e As System.Diagnostics.DataReceivedEventArgs) Handles RubyScript.ErrorDataReceived
+    Private Sub RubyScript_ErrorDataReceived(ByVal sender As System.Object, ByVal e As System.Diagnostics.DataReceivedEventArgs) Handles RubyScript.ErrorDataReceived
         ' e.Data is Nothing when the stream closes, so only a newline is added then.
         AppendOutputText(vbNewLine & e.Data)
     End Sub
 
-    Private Sub MyProcess_OutputDataReceived(ByVal sender As System.Object, ByVal e As System.Diagnostics.DataReceivedEventArgs) Handles RubyScript.OutputDataReceived
+    Private Sub RubyScript_OutputDataReceived(ByVal sender As System.Object, ByVal e As System.Diagnostics.DataReceivedEventArgs) Handles RubyScript.OutputDataReceived
         AppendOutputText(vbNewLine & e.Data)
     End Sub
 
